@@ -113,8 +113,9 @@ Module Clients
 
 
         Catch ex As Exception
-            ' Any read failure ends this thread, and no further events are received.
-            MessageBox.Show(ex.Message, "Verbindungsfehler Event")
+            ' Any read failure ends this thread, and no further events are received. After
+            ' Disconnect the failure is the closed connection itself, and no error is shown.
+            If Not Clients_End Then MessageBox.Show(ex.Message, "Verbindungsfehler Event")
         End Try
     End Sub
 
