@@ -25,6 +25,7 @@ End Class
 
 ''' <summary>
 ''' Each test starts connected to the stand-in, as the window connects on Load, and ends disconnected.
+''' One class, so that the tests of the shared Clients state run one after another.
 ''' </summary>
 Public Class PluginTests
     Implements IClassFixture(Of StandIn), IDisposable
