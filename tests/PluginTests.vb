@@ -49,7 +49,7 @@ Public Class PluginTests
             Assert.True(Line.Wait(60000))
             Assert.Equal("Verbunden", Line.Result)
         Finally
-            Process.GetProcessById(Plugin.Id).Kill()
+            Plugin.Kill()
             Peer.Kill()
         End Try
     End Sub
