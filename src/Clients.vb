@@ -57,6 +57,7 @@ Module Clients
             E_Read = New StreamReader(E_Stream)
 
         Catch ex As Exception
+            C_Client.Close()
             CE_Error = ex
             Return False
         End Try
@@ -64,8 +65,8 @@ Module Clients
         EventThread = New Threading.Thread(AddressOf GetEvent)
         ' A background thread does not keep the process alive on exit.
         EventThread.IsBackground = True
-        EventThread.Start()
         Clients_End = False
+        EventThread.Start()
         Return True
     End Function
 
@@ -108,6 +109,8 @@ Module Clients
 
                 If Not IsNothing(Zeile) Then
                     EventDelegat.Invoke(Zeile)
+                Else
+                    Exit While
                 End If
             End While
 
@@ -140,9 +143,9 @@ Module Clients
             Return (ResultCode = "1")
         End If
 
-        C_Write.WriteLine(Command)
-        C_Write.Flush()
         Try
+            C_Write.WriteLine(Command)
+            C_Write.Flush()
             ' At end of stream ReadLine returns Nothing. The resulting exception is caught and
             ' False is returned.
             C_Parameter = C_Read.ReadLine.Split(";").ToList
@@ -187,8 +190,14 @@ Module Clients
                     Return (ResultCode = "1")
                 End If
 
-                C_Write.WriteLine("10")
-                C_Write.Flush()
+                Try
+                    C_Write.WriteLine("10")
+                    C_Write.Flush()
+                Catch ex As Exception
+                    CE_Error = ex
+                    ResultCode = "0"
+                    Return (ResultCode = "1")
+                End Try
 
 
                 If Not Group = True Then
@@ -226,33 +235,39 @@ Module Clients
                 End If
 
 
-                C_Write.WriteLine("11")
-                C_Write.Flush()
-
-                ' Cleared before the replies are read, so group mode is off even if reading fails.
+                ' Cleared before the command is written, so group mode is off even if sending or reading fails.
                 If Group Then
                     Group = Not Group
                 End If
 
-                Zeile = C_Read.ReadLine
-                ' Answerlist keeps the header and every reply line in order.
-                Answerlist.Add(Zeile)
-                Dim Parameter As String() = Zeile.Split(";")
-                ' Field 1 of the header is the reply count, and Answers + 1 further lines are
-                ' read. Example: header "1;2" reads three lines, and replies "110" make the call
-                ' return False.
-                Answers = Parameter(1)
+                Try
+                    C_Write.WriteLine("11")
+                    C_Write.Flush()
 
-                For i As Integer = 1 To Answers + 1
                     Zeile = C_Read.ReadLine
+                    ' Answerlist keeps the header and every reply line in order.
                     Answerlist.Add(Zeile)
-                    ' A reply counts as success only if it starts with "1".
-                    If Zeile.StartsWith("1") Then
-                        ResultCode = ResultCode & "1"
-                    Else
-                        ResultCode = ResultCode & "0"
-                    End If
-                Next
+                    Dim Parameter As String() = Zeile.Split(";")
+                    ' Field 1 of the header is the reply count, and Answers + 1 further lines are
+                    ' read. Example: header "1;2" reads three lines, and replies "110" make the call
+                    ' return False.
+                    Answers = Parameter(1)
+
+                    For i As Integer = 1 To Answers + 1
+                        Zeile = C_Read.ReadLine
+                        Answerlist.Add(Zeile)
+                        ' A reply counts as success only if it starts with "1".
+                        If Zeile.StartsWith("1") Then
+                            ResultCode = ResultCode & "1"
+                        Else
+                            ResultCode = ResultCode & "0"
+                        End If
+                    Next
+                Catch ex As Exception
+                    CE_Error = ex
+                    ResultCode = "0"
+                    Return (ResultCode = "1")
+                End Try
                 If ResultCode.Contains("0") Then
                     C_Parameter = {"Fehler innerhalb der Gruppe"}.ToList
                 End If
@@ -276,8 +291,14 @@ Module Clients
                     C_Parameter = {"Keine Verbindung zum Server"}.ToList
                     Return (ResultCode = "1")
                 End If
-                C_Write.WriteLine(Command)
-                C_Write.Flush()
+                Try
+                    C_Write.WriteLine(Command)
+                    C_Write.Flush()
+                Catch ex As Exception
+                    CE_Error = ex
+                    ResultCode = "0"
+                    Return (ResultCode = "1")
+                End Try
                 ResultCode = "1"
                 Return (ResultCode = "1")
         End Select

@@ -44,7 +44,7 @@ Public Class MBS_HK
     ''' </summary>
     Private Sub BGruppe_Click(sender As Object, e As EventArgs) Handles BGruppe.Click
         ZeigeAntwort(Send_CommandGroup(TBKommando.Text))
-        If TBKommando.Text = "11" Or TBKommando.Text = "End" Then LBAntworten.Items.AddRange(Answerlist.ToArray)
+        If TBKommando.Text = "11" Or TBKommando.Text = "End" Then LBAntworten.Items.AddRange(Answerlist.OfType(Of String).ToArray)
     End Sub
 
     Private Sub ZeigeAntwort(Ok As Boolean)

@@ -91,6 +91,22 @@ Public Class PluginTests
     End Sub
 
     <Fact>
+    Sub Group_FailsAndEventsStopWhenTheMainProgramEnds()
+        Disconnect()
+        Dim Peer = StandIn.Start("32399 32400")
+        Assert.True(Connect(, 32399, 32400))
+        Assert.True(Send_Command("Set;W4;1"))
+        Assert.True(Send_CommandGroup("Begin"))
+        Peer.Kill()
+        Peer.WaitForExit()
+        Dim Cpu = Process.GetCurrentProcess().TotalProcessorTime
+        Threading.Thread.Sleep(1000)
+        Assert.InRange(Process.GetCurrentProcess().TotalProcessorTime - Cpu, TimeSpan.Zero, TimeSpan.FromMilliseconds(500))
+        Assert.False(Send_CommandGroup("End"))
+        Assert.NotNull(CE_Error)
+    End Sub
+
+    <Fact>
     Sub Event_ReachesEventDelegat()
         Send_Command("Set;W2;0")
         Dim Line As String = Nothing
